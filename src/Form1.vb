@@ -198,6 +198,12 @@ Public Class Form1
 
     Dim windowopa
 
+    Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        '押した位置を覚える（移動とCtrl+ドラッグの起点）
+        TextBoxNewSize = New System.Drawing.Size(e.X, e.Y)
+        windowopa = System.Windows.Forms.Cursor.Position.Y
+    End Sub
+
     Private Sub TextBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         '新しい位置を計算する
 
