@@ -305,15 +305,15 @@ errr:
             ListBox1.Items.RemoveAt(0)
         Next
         Dim files() As String
-        files = System.IO.Directory.GetFiles("tomaclockimages\", "*.jpg")
+        files = System.IO.Directory.GetFiles("tomaclockimages", "*.jpg")
         For Each file As String In files
             ListBox1.Items.Add(file)
         Next file
-        files = System.IO.Directory.GetFiles("tomaclockimages\", "*.gif")
+        files = System.IO.Directory.GetFiles("tomaclockimages", "*.gif")
         For Each file As String In files
             ListBox1.Items.Add(file)
         Next file
-        files = System.IO.Directory.GetFiles("tomaclockimages\", "*.bmp")
+        files = System.IO.Directory.GetFiles("tomaclockimages", "*.bmp")
         For Each file As String In files
             ListBox1.Items.Add(file)
         Next file
