@@ -6,7 +6,7 @@ Public Class Form1Tests
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(IO.Path.Combine(dir, "tomaclockimages"))
         Environment.CurrentDirectory = dir
-        If ini IsNot Nothing Then IO.File.WriteAllText("tomaclock.ini", ini)
+        IO.File.WriteAllText("tomaclock.ini", ini)
         ' Each picture is a plain square whose side tells which file is shown.
         For i = 0 To pictures.Length - 1
             Dim format = If(pictures(i).EndsWith(".jpg"), Imaging.ImageFormat.Jpeg, If(pictures(i).EndsWith(".gif"), Imaging.ImageFormat.Gif, Imaging.ImageFormat.Bmp))
