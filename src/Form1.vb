@@ -36,6 +36,8 @@ Public Class Form1
             tPen.Width = 13
             gazouha = 0
             g1.DrawArc(tPen, 0, 0, 300, 300, 0, 360)
+            tPen.Dispose()
+            g1.Dispose()
 
             ' Label1 is placed inside the picture box so its transparent background shows the
             ' picture.
@@ -60,6 +62,8 @@ Public Class Form1
             tPen.Width = 13
             gazouha = 0
             g1.DrawArc(tPen, 0, 0, 300, 300, 0, 360)
+            tPen.Dispose()
+            g1.Dispose()
 
             PictureBox1.Controls.Add(Label1)
             yomikomi()
@@ -189,6 +193,8 @@ Public Class Form1
             Secondstr = Mid(TimeString, 7, 2)
             Second = Int(Secondstr) * 6
             g.DrawPie(Penhour, 20, 20, 260, 260, 270 + Second - 1, 1)
+            myPen.Dispose()
+            Penhour.Dispose()
 
         End If
     End Sub
@@ -321,6 +327,8 @@ errr:
         Dim gazouhassei As Integer
         Dim filesha As String
         Dim gazou As Image
+        ' The picture shown until now is released once the new one is set.
+        Dim furuigazou As Image = PictureBox1.Image
 
         ' An empty folder falls back to the built-in image.
         If ListBox1.Items.Count = 0 Then
@@ -332,9 +340,15 @@ errr:
             gazouhassei = Int(Rnd() * ListBox1.Items.Count)
             filesha = ListBox1.Items.Item(gazouhassei)
 
-            gazou = Image.FromFile(ListBox1.Items.Item(gazouhassei))
+            Try
+                gazou = Image.FromFile(ListBox1.Items.Item(gazouhassei))
+            Catch ex As OutOfMemoryException
+                ' A file that is not a readable picture shows the built-in image instead.
+                gazou = My.Resources.shima2
+            End Try
             PictureBox1.Image = gazou
         End If
+        furuigazou.Dispose()
 
     End Sub
 
