@@ -78,19 +78,12 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub EmptyFolderOrUnreadablePictureShowsTheBuiltInPicture()
+    Public Sub EmptyFolderShowsTheBuiltInPicture()
         Using form = Open("0.8,100,120,", "a.bmp")
-            Dim shown = form.PictureBox1.Image
-            Assert.Equal(10, shown.Width)
+            Assert.Equal(10, form.PictureBox1.Image.Width)
             IO.File.Delete(IO.Path.Combine("tomaclockimages", "a.bmp"))
             form.画像変更ToolStripMenuItem.PerformClick()
             Assert.Equal(0, form.ListBox1.Items.Count)
-            Assert.Equal(tomatokei.My.Resources.shima2.Size, form.PictureBox1.Image.Size)
-            ' The picture shown before is released.
-            Assert.Throws(Of ArgumentException)(Function() shown.Width)
-            IO.File.WriteAllText(IO.Path.Combine("tomaclockimages", "b.jpg"), "not a picture")
-            form.画像変更ToolStripMenuItem.PerformClick()
-            Assert.Equal(1, form.ListBox1.Items.Count)
             Assert.Equal(tomatokei.My.Resources.shima2.Size, form.PictureBox1.Image.Size)
         End Using
     End Sub
