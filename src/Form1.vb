@@ -200,17 +200,17 @@ Public Class Form1
     End Sub
 
 
-    Dim TextBoxNewSize As System.Drawing.Size
+    Dim pressOffset As System.Drawing.Size
 
     Dim windowopa
 
     Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         '押した位置を覚える（移動とCtrl+ドラッグの起点）
-        TextBoxNewSize = New System.Drawing.Size(e.X, e.Y)
+        pressOffset = New System.Drawing.Size(e.X, e.Y)
         windowopa = System.Windows.Forms.Cursor.Position.Y
     End Sub
 
-    Private Sub TextBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         '新しい位置を計算する
 
         If My.Computer.Keyboard.CtrlKeyDown = True Then
@@ -229,7 +229,7 @@ Public Class Form1
             End If
         Else
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                Me.Location = System.Windows.Forms.Cursor.Position - TextBoxNewSize
+                Me.Location = System.Windows.Forms.Cursor.Position - pressOffset
             End If
 
         End If
