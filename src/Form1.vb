@@ -202,12 +202,12 @@ Public Class Form1
 
     Dim pressOffset As System.Drawing.Size
 
-    Dim windowopa
+    Dim pressY
 
     Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         '押した位置を覚える（移動とCtrl+ドラッグの起点）
         pressOffset = New System.Drawing.Size(e.X, e.Y)
-        windowopa = System.Windows.Forms.Cursor.Position.Y
+        pressY = System.Windows.Forms.Cursor.Position.Y
     End Sub
 
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
@@ -216,10 +216,10 @@ Public Class Form1
         If My.Computer.Keyboard.CtrlKeyDown = True Then
             If e.Button = Windows.Forms.MouseButtons.Left Then
 
-                ' The change is measured from the fixed Y in windowopa, so it is added again on
+                ' The change is measured from the fixed Y in pressY, so it is added again on
                 ' every move event while the button is held; dragging upward raises opacity. With
-                ' opacity 0.6, windowopa 500 and cursor Y 450: Int(60 + 50/25) / 100 = 0.62.
-                Me.Opacity = Int(Me.Opacity * 100 + (windowopa - System.Windows.Forms.Cursor.Position.Y) / 25) / 100
+                ' opacity 0.6, pressY 500 and cursor Y 450: Int(60 + 50/25) / 100 = 0.62.
+                Me.Opacity = Int(Me.Opacity * 100 + (pressY - System.Windows.Forms.Cursor.Position.Y) / 25) / 100
 
                 If Me.Opacity < 0.2 Then Me.Opacity = 0.2
                 ' Opacity is kept between 0.2 and 1, and anything above 0.99 becomes fully opaque.
