@@ -267,23 +267,23 @@ Public Class Form1
     End Sub
 
     Private Sub yomikomi()
-        Dim di
+        Dim savedOpacity
         Dim Locationxy As System.Drawing.Point
-        Dim di1
-        Dim di2
+        Dim savedX
+        Dim savedY
         ' Any read error, such as a missing or malformed file, rewrites the file from the current
         ' values. Opacity may already have been applied.
         On Error GoTo errr
 
         FileOpen(1, "tomaclock.ini", OpenMode.Input)
-        Input(1, di)
-        Me.Opacity = di
-        Input(1, di1)
-        Input(1, di2)
+        Input(1, savedOpacity)
+        Me.Opacity = savedOpacity
+        Input(1, savedX)
+        Input(1, savedY)
 
 
-        Locationxy.X = di1
-        Locationxy.Y = di2
+        Locationxy.X = savedX
+        Locationxy.Y = savedY
         Me.Location = Locationxy
         FileClose(1)
 
