@@ -325,7 +325,7 @@ errr:
         Next file
 
         Dim gazouhassei As Integer
-        Dim filesha As String
+        Dim gazoufile As String
         Dim gazou As Image
         ' The picture shown until now is released once the new one is set.
         Dim furuigazou As Image = PictureBox1.Image
@@ -338,10 +338,10 @@ errr:
             Randomize()
             ' Rnd is below 1, so the index is 0 to Count-1.
             gazouhassei = Int(Rnd() * ListBox1.Items.Count)
-            filesha = ListBox1.Items.Item(gazouhassei)
+            gazoufile = ListBox1.Items.Item(gazouhassei)
 
             Try
-                gazou = Image.FromFile(ListBox1.Items.Item(gazouhassei))
+                gazou = Image.FromFile(gazoufile)
             Catch ex As OutOfMemoryException
                 ' A file that is not a readable picture shows the built-in image instead.
                 gazou = My.Resources.shima2
