@@ -34,7 +34,6 @@ Public Class Form1
             tPen = New Pen(Color.Blue)
             tPen.Color = Color.DeepPink
             tPen.Width = 13
-            gazouha = 0
             g1.DrawArc(tPen, 0, 0, 300, 300, 0, 360)
             tPen.Dispose()
             g1.Dispose()
@@ -60,7 +59,6 @@ Public Class Form1
             tPen = New Pen(Color.Blue)
             tPen.Color = Color.DeepPink
             tPen.Width = 13
-            gazouha = 0
             g1.DrawArc(tPen, 0, 0, 300, 300, 0, 360)
             tPen.Dispose()
             g1.Dispose()
@@ -71,7 +69,6 @@ Public Class Form1
 
         End If
     End Sub
-    Dim gazouha As Integer
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Label1.Text = DateString & vbLf & vbCr & TimeString
 
@@ -333,7 +330,6 @@ errr:
         ' An empty folder falls back to the built-in image.
         If ListBox1.Items.Count = 0 Then
             PictureBox1.Image = My.Resources.shima2
-            gazouha = 0
         Else
             Randomize()
             ' Rnd is below 1, so the index is 0 to Count-1.
